@@ -169,6 +169,7 @@ Partial Public Class HMUpdtREC
             CurRec = VariantType.Empty
             ' Null marks add mode, so InitReco skips the HMRecMast lookup while it is set.
             AddMode = VariantType.Null
+            If sFindMRNo <> 0 Then mrno.Text = sFindMRNo
             If sfindappid <> 0 Then
                 appid.Text = sfindappid
                 ' Val makes the filter contain only a number.

@@ -431,6 +431,8 @@ Skip1:
             ' Removes the deleted rows and fixes the reduced balances as current values, so the
             ' grid lists only amounts still owed after the credit.
             dtTable.AcceptChanges()
+            ' The Print_Inv column of an earlier patient goes with the old columns, so Cells(1) stays the receipt number.
+            DataGridView2.Columns.Clear()
             DataGridView2.DataSource = dtTable.DefaultView
             DataGridView2.ReadOnly = True
             DataGridView2.SelectionMode = DataGridViewSelectionMode.CellSelect

@@ -127,6 +127,23 @@ Friend Module FormHost
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Runs the form's message loop, as the host's Application.Run does, with one step a tick; keys
+    ''' sent with SendKeys are handled between steps. Returns whether the steps closed the form.
+    ''' </summary>
+    Friend Function RunSteps(ByVal f As HMUpdtREC, ParamArray steps() As Action) As Boolean
+        Dim iStep As Integer = 0
+        Dim oStepTimer As New Timer With {.Interval = 300}
+        AddHandler oStepTimer.Tick, Sub()
+                                        If iStep < steps.Length Then steps(iStep)() Else oStepTimer.Stop() : f.Close()
+                                        iStep += 1
+                                    End Sub
+        oStepTimer.Start()
+        Application.Run(f)
+        oStepTimer.Dispose()
+        Return iStep = steps.Length
+    End Function
+
     ''' <summary>Types text into a box as a user does: focus, text, then focus moves on.</summary>
     ''' <summary>Presses a key in a control: the key-down message goes through the same processing as a typed one.</summary>
     Friend Sub PressKey(ByVal oControl As Control, ByVal key As Keys)

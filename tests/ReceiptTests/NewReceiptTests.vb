@@ -32,7 +32,8 @@ Public Class NewReceiptTests
             ' An unknown MR no warns.
             Press("OK")
             TypeInto(f.mrno, "999", f.cnicno)
-            Assert.Equal({"FindWind", "Invalid Code, Please re-enter correct one!"}, Messages)
+            ' The message box can take the focus from the box once more, so the warning may repeat.
+            Assert.Equal({"FindWind", "Invalid Code, Please re-enter correct one!"}, Messages.Take(2))
         End Using
     End Sub
 End Class

@@ -108,7 +108,7 @@ Partial Public Class HMUpdtREC
         mQuery = "Insert Into HMRecMast(doctype,docno,receiptno,iscancel,entruser,entrdate) "
         ' docno and receiptno both get the receipt number.
         mQuery = mQuery & "Values('" & SqlText(Trim(doctype.Text)) & "','" & SqlText(Trim(receiptno.Text)) & "','" & SqlText(Trim(receiptno.Text)) & "',"
-        mQuery = mQuery & "0,'" & SqlText(sUserId) & "','" & Format(Now, "yyyy/MM/dd hh:mm") & "'"
+        mQuery = mQuery & "0,'" & SqlText(sUserId) & "','" & Format(Now, "yyyy/MM/dd HH:mm") & "'"
         mQuery = mQuery & ")"
         sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
         If Len(Trim(sErrMessage)) <= 0 Then
@@ -172,7 +172,7 @@ InsertHMRECTRANS:
         mQuery = mQuery & "cardbank='" & SqlText(Trim(cardbank.Text)) & "',"
         mQuery = mQuery & "iscancel=0,cancuser='',cancdate=null,"
         mQuery = mQuery & "updtuser='" & SqlText(sUserId) & "',"
-        mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
+        mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd HH:mm") & "' "
         mQuery = mQuery & "where receiptno='" & SqlText(receiptno.Text) & "' "
         sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
         If Len(Trim(sErrMessage)) > 0 Then
@@ -372,7 +372,7 @@ HMRecDataOnly:
         sHMRECEIPT = sHMRECEIPT & "claimcard=0&"
         sHMRECEIPT = sHMRECEIPT & "iscancel=0&cancuser=''&cancdate=''&"
         sHMRECEIPT = sHMRECEIPT & "updtuser=" & sUserId & "&"
-        sHMRECEIPT = sHMRECEIPT & "updtdate=" & Format(Now, "yyyyMMddhhmm") & ""
+        sHMRECEIPT = sHMRECEIPT & "updtdate=" & Format(Now, "yyyyMMddHHmm") & ""
         sHmrecURL = "hmpostreceipt.php?esid=tec&" & Trim(sHMRECEIPT) & ""
         sErrMessage = ExecSQLWeb(sHmrecURL)
         ' Only a reply starting with "Error" stops the save. By this point the database rows and

@@ -26,6 +26,8 @@ Public Class SaveTests
                 Table("select tranno,trantype,trancode,tranamnt,dracctcode,cracctcode from hmrectran order by tranno"))
             Assert.Equal({"HMINV|101|1150|CONSINC1", "HMINV|102|150|SRBCODE", "HMINV|201|500|TESTINCM", "HMREC|1|100|PATRABLE", "HMREC|3|1000|PATRABLE"},
                 Table("select vochtype,tranno,dramount,cracctcode from gltranlink where vochno='1' order by vochtype,tranno"))
+            ' Entry and update times are stored on the 24-hour clock.
+            Assert.InRange(CDate(Rows("select entrdate from hmrecmast").Rows(0)(0)), Now.AddMinutes(-2), Now)
             Assert.Equal("TO RECORD SRB INV " & sInv & " - SRB 15% PATIENT: ALI RAZA", Rows("select drremarks from gltranlink where tranno=102").Rows(0)(0))
             Dim sPosted As String = File.ReadAllText(Path.Combine(WebData, "receipts.json"))
             Assert.Contains("""patientname"": ""ALI RAZA""", sPosted)

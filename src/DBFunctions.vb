@@ -22,12 +22,11 @@ Public Module DBFunctions
     ''' is never changed.
     ''' </summary>
     Private Function ToMariaDB(ByVal sql As String) As String
-        sql = Regex.Replace(sql, "'(?:[^'\\]|''|\\.)*'(\s*\+)?|\+(?=\s*')|\bisnull\s*\(", _
+        Return Regex.Replace(sql, "'(?:[^'\\]|''|\\.)*'(\s*\+)?|\+(?=\s*')|\bisnull\s*\(", _
             Function(m As Match)
                 If m.Value.StartsWith("'") Then Return If(m.Groups(1).Success, m.Value.Substring(0, m.Groups(1).Index - m.Index) & "||", m.Value)
                 Return If(m.Value = "+", "||", "ifnull(")
             End Function, RegexOptions.IgnoreCase)
-        Return sql
     End Function
 
     Private Function OpenCommand(ByVal connstr As String, ByVal sql As String) As MySqlCommand

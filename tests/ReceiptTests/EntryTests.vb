@@ -63,4 +63,20 @@ Public Class EntryTests
             Assert.True(f.IsDisposed)
         End Using
     End Sub
+    <Fact>
+    Public Sub AmountCellKeepsDigitsAndOnePoint()
+        Using f = OpenForm()
+            f.cmdNew.PerformClick()
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("amount")
+            f.DataGridView1.BeginEdit(True)
+            Dim oBox As TextBox = f.DataGridView1.EditingControl
+            oBox.Text = ""
+            For Each cKey As Char In "12a.5.0"
+                Dim e As New KeyPressEventArgs(cKey)
+                GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oBox, {e})
+                If Not e.Handled Then oBox.AppendText(cKey)
+            Next
+            Assert.Equal("12.50", oBox.Text)
+        End Using
+    End Sub
 End Class

@@ -12,7 +12,7 @@ Friend Module FormHost
     Friend ReadOnly Messages As New List(Of String)
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
     Private ReadOnly Answered As New HashSet(Of Form)
-    Private WithEvents DialogTimer As New Timer With {.Interval = 50}
+    Private WithEvents DialogTimer As Timer
 
     Sub New()
         DBFunctions.dsnCompStr = If(Environment.GetEnvironmentVariable("HMREC_DB"), "server=127.0.0.1;port=3307;database=hmrec;uid=hm;pwd=hm;SslMode=None")
@@ -39,6 +39,9 @@ Friend Module FormHost
         File.Delete(Path.Combine(WebData, "receipts.json"))
         Messages.Clear()
         Answers.Clear()
+        ' A WinForms timer ticks on the thread that made it, so each test makes its own.
+        If DialogTimer IsNot Nothing Then DialogTimer.Dispose()
+        DialogTimer = New Timer With {.Interval = 50}
     End Sub
 
     Friend Sub Sql(ParamArray statements() As String)

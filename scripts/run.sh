@@ -43,7 +43,7 @@ export HMREC_WEB_DATA="$run/web" CRYSTAL_PRINT_DIR="$run/prints"
 
 case "${1:-test}" in
   test)
-    dotnet test tests/ReceiptTests/ReceiptTests.vbproj -v q --nologo ;;
+    dotnet test tests/ReceiptTests/ReceiptTests.vbproj -v q --nologo --blame-hang-timeout 300s --blame-hang-dump-type none ;;
   start)
     shift
     if [ "$(mysql --protocol=tcp -h127.0.0.1 -P3307 -uhm -phm hmrec -N -e 'select count(*) from hmconsultants')" = 0 ]; then

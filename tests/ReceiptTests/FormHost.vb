@@ -77,7 +77,13 @@ Friend Module FormHost
 
     ''' <summary>Answers a message box with the button of that caption (OK, Yes, No).</summary>
     Friend Sub Press(ByVal sButton As String)
-        Answer(Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = sButton).PerformClick())
+        Answer(Sub(f) Click(f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = sButton)))
+    End Sub
+
+    ''' <summary>Clicks a dialog's button; a box opened over another one leaves that one disabled, so it is enabled first.</summary>
+    Private Sub Click(ByVal oButton As Button)
+        oButton.FindForm().Enabled = True
+        oButton.PerformClick()
     End Sub
 
     Private Sub DialogTimer_Tick(sender As Object, e As EventArgs) Handles DialogTimer.Tick
@@ -88,7 +94,8 @@ Friend Module FormHost
         Dim sText As String = If(oText Is Nothing, oDialog.GetType().Name, oText.GetValue(oDialog))
         If Answers.Count = 0 Then
             Messages.Add("unexpected: " & sText)
-            oDialog.Close()
+            Dim oButton As Button = oDialog.Controls.OfType(Of Button).FirstOrDefault()
+            If oButton Is Nothing Then oDialog.Close() Else Click(oButton)
         Else
             Messages.Add(sText)
             Try

@@ -5,7 +5,6 @@
 #   run.sh start [HMREC|HMRECC|X] [appid] [mrno]   loads examples/sample-data.sql into an empty database and opens the form
 set -euo pipefail
 cd "$(dirname "$0")/.."
-top=$PWD
 run=${HMREC_RUN:-/tmp/hmrec-run}
 mkdir -p "$run"
 export MONO_IOMAP=all

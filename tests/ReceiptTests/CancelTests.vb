@@ -23,7 +23,7 @@ Public Class CancelTests
             Press("OK")
             f.cmdDel.PerformClick()
             Assert.Equal({"ADDelePwd", "Unauthorized Password!"}, Messages)
-            Assert.Equal("0", Rows("select iscancel from hmrecmast").Rows(0)(0).ToString())
+            Assert.Equal({"0"}, Table("select iscancel from hmrecmast"))
 
             Messages.Clear()
             AnswerPassword("4321")
@@ -31,7 +31,7 @@ Public Class CancelTests
             Press("OK")
             f.cmdDel.PerformClick()
             Assert.Equal({"ADDelePwd", "Are You Sure, Delete this document ?", "Document Cancelled Seccessfully!"}, Messages)
-            Assert.Equal("1|tester", String.Join("|", Rows("select iscancel,cancuser from hmrecmast").Rows(0).ItemArray))
+            Assert.Equal({"1|tester"}, Table("select iscancel,cancuser from hmrecmast"))
             Assert.Equal(0, Rows("select * from hmrectran where iscancel<>1").Rows.Count)
             Assert.Equal(0, Rows("select * from gltranlink where iscancel<>1").Rows.Count)
             Assert.Equal("{}", File.ReadAllText(Path.Combine(WebData, "receipts.json")))

@@ -54,6 +54,11 @@ Friend Module FormHost
         Return getdata(dsnCompType, dsnCompStr, sQuery)
     End Function
 
+    ''' <summary>A query's rows, each as its values joined with "|".</summary>
+    Friend Function Table(ByVal sQuery As String) As String()
+        Return Rows(sQuery).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
+    End Function
+
     ''' <summary>Fills the login context like the host example and shows the form, so its Load runs.</summary>
     Friend Function OpenForm(Optional ByVal sPara As String = "HMREC", Optional ByVal lAppId As Long = 0, Optional ByVal lMrNo As Long = 0, Optional ByVal sRights As String = "1111") As HMUpdtREC
         sUserId = "tester" : sAccess = sRights : sCompName = "Test Clinic" : sMenudesc = "Patient Receipts"

@@ -5,10 +5,6 @@ Public Class SaveTests
         ResetData()
     End Sub
 
-    Private Shared Function Table(ByVal sQuery As String) As String()
-        Return Rows(sQuery).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
-    End Function
-
     <Fact>
     Public Sub SaveWritesReceiptLinesLedgerLinksAndWebPost()
         Using f = OpenForm()

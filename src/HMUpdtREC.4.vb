@@ -336,6 +336,9 @@ Partial Public Class HMUpdtREC
     ''' </summary>
     Private Sub ShowPDues()
         tprevdues.Text = 0
+        ' The dues grid empties with tprevdues, so no way out below leaves an earlier patient's rows; the
+        ' Print_Inv column goes with the old columns, so Cells(1) stays the receipt number.
+        DataGridView2.Columns.Clear()
         ' Each inner SUM returns NULL when it finds no rows. The outer SUM is also NULL when both
         ' are empty, which ends the method at the DBNull check with tprevdues left at 0.
         mQuery = "select sum(isnull(dt.balanceamount,0)) as balanceamount from ("
@@ -352,7 +355,7 @@ Partial Public Class HMUpdtREC
         mQuery = mQuery & "and a.entrydate>='2021-08-01' "
         mQuery = mQuery & ") dt "
         Dim dtBalance As DataTable = getdata(dsnCompType, dsnCompStr, mQuery)
-        ' Leaving early keeps tprevdues at 0 and does not rebuild DataGridView2.
+        ' Leaving early keeps tprevdues at 0 and DataGridView2 empty.
         If dtBalance.Rows.Count <= 0 Then Exit Sub
         If IsDBNull(dtBalance.Rows(0)("balanceamount")) = True Then Exit Sub
         tprevdues.Text = Val(dtBalance.Rows(0)("balanceamount"))
@@ -431,8 +434,6 @@ Skip1:
             ' Removes the deleted rows and fixes the reduced balances as current values, so the
             ' grid lists only amounts still owed after the credit.
             dtTable.AcceptChanges()
-            ' The Print_Inv column of an earlier patient goes with the old columns, so Cells(1) stays the receipt number.
-            DataGridView2.Columns.Clear()
             DataGridView2.DataSource = dtTable.DefaultView
             DataGridView2.ReadOnly = True
             DataGridView2.SelectionMode = DataGridViewSelectionMode.CellSelect

@@ -443,6 +443,7 @@ Skip1:
             With oLinkCol
                 .HeaderText = "Print_Inv"
                 .Text = "Print"
+                .UseColumnTextForButtonValue = True
                 .Width = 70
                 .ReadOnly = True
                 .Frozen = False

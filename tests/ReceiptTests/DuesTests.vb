@@ -26,6 +26,7 @@ Public Class DuesTests
             TypeInto(f.mrno, "1001", f.cnicno)
             Assert.Equal("350", f.tprevdues.Text)
             Assert.Equal({"2=350"}, Dues(f))
+            Assert.Equal("Print", f.DataGridView2.Rows(0).Cells(3).FormattedValue)
             ReadReport(Reports)
             DoubleClick(f.DataGridView2, 0)
             ' The next patient's dues replace the list, and a row still previews its own receipt.

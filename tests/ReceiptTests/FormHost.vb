@@ -39,9 +39,10 @@ Friend Module FormHost
         File.Delete(Path.Combine(WebData, "receipts.json"))
         Messages.Clear()
         Answers.Clear()
-        ' A WinForms timer ticks on the thread that made it, so each test makes its own.
+        ' A WinForms timer ticks on the thread that made it, so each test makes its own. It runs
+        ' from the start, so a window that opens before any answer is queued is closed too.
         If DialogTimer IsNot Nothing Then DialogTimer.Dispose()
-        DialogTimer = New Timer With {.Interval = 50}
+        DialogTimer = New Timer With {.Interval = 50, .Enabled = True}
     End Sub
 
     Friend Sub Sql(ParamArray statements() As String)
@@ -77,7 +78,6 @@ Friend Module FormHost
     ''' </summary>
     Friend Sub Answer(ByVal handler As Action(Of Form))
         Answers.Enqueue(handler)
-        DialogTimer.Start()
     End Sub
 
     ''' <summary>Answers a message box with the button of that caption (OK, Yes, No).</summary>
@@ -92,6 +92,11 @@ Friend Module FormHost
     End Sub
 
     Private Sub DialogTimer_Tick(sender As Object, e As EventArgs) Handles DialogTimer.Tick
+        ' Mono ignores Close on a window that is disabled or while another modal window is active;
+        ' an answered window still shown is ended by its result instead, as its closing button does.
+        For Each oShown In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Answered.Contains(f)).ToList()
+            oShown.DialogResult = DialogResult.Cancel
+        Next
         Dim oDialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso Not Answered.Contains(f))
         If oDialog Is Nothing Then Exit Sub
         Answered.Add(oDialog)

@@ -164,7 +164,6 @@ Friend Module FormHost
         Return iStep = steps.Length
     End Function
 
-    ''' <summary>Types text into a box as a user does: focus, text, then focus moves on.</summary>
     ''' <summary>Presses a key in a control: the key-down message goes through the same processing as a typed one.</summary>
     Friend Sub PressKey(ByVal oControl As Control, ByVal key As Keys)
         Dim msg As Message = Message.Create(oControl.Handle, &H100, New IntPtr(key), IntPtr.Zero)
@@ -172,6 +171,7 @@ Friend Module FormHost
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Types text into a box as a user does: focus, text, then focus moves on.</summary>
     Friend Sub TypeInto(ByVal oBox As Control, ByVal sText As String, ByVal oNext As Control)
         oBox.Focus()
         Application.DoEvents()

@@ -35,7 +35,8 @@ Module ADGLLink
     ''' Rebuilds the link entries for one voucher in three stages. First it flags existing ledger
     ''' and link rows as cancelled. Then it writes fresh gltranlink rows for the known voucher
     ''' types. Finally it deletes the flagged rows. If either cancel update fails, the routine stops
-    ''' before anything is deleted or inserted.
+    ''' before anything is deleted or inserted; any later step that fails shows its error and SQL
+    ''' and stops the routine.
     ''' </summary>
     Public Sub GenrGLLink(ByVal m_vochtype As Object, ByVal m_vochno As Object)
         mQuery = "Update gltran set iscancel=1 where (brancode is null or brancode=0 or brancode=1) and vochtype='" & SqlText(m_vochtype) & "' and vochno='" & SqlText(m_vochno) & "' "
@@ -93,6 +94,7 @@ BBB:
             ' rebuilt. Rerunning therefore does not duplicate them.
             mQuery = "delete from gltranlink where (brancode is null or brancode=0 or brancode=1) and vochtype='HMINV' and vochno='" & SqlText(Trim(m_vochno)) & "' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -103,6 +105,7 @@ BBB:
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " "
             mQuery = mQuery & "and a.trancode='CONS' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -113,6 +116,7 @@ BBB:
             ' so several rows can share that number.
             mQuery = mQuery & "and a.trancode<>'CONS' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -128,6 +132,7 @@ BBB:
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.trancode='CONS' and a.receiptno=" & Val(m_vochno) & " "
             mQuery = mQuery & "and (b.srbamnt is not null and b.srbamnt<>0) "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
         ElseIf m_vochtype = "HMINV" Then
             Dim I As Integer = 0
             Dim aRsTmp As DataTable
@@ -157,6 +162,7 @@ AAA0:
 BBB0:
             mQuery = "delete from gltranlink where (brancode is null or brancode=0 or brancode=1) and vochtype='HMINV' and vochno='" & SqlText(Trim(m_vochno)) & "' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -165,6 +171,7 @@ BBB0:
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " "
             mQuery = mQuery & "and a.trancode='CONS' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -173,6 +180,7 @@ BBB0:
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " "
             mQuery = mQuery & "and a.trancode<>'CONS' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -186,6 +194,7 @@ BBB0:
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.trancode='CONS' and a.receiptno=" & Val(m_vochno) & " "
             mQuery = mQuery & "and (b.srbamnt is not null and b.srbamnt<>0) "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
         ElseIf m_vochtype = "HMREC" Then
 
             Dim I As Integer = 0
@@ -216,6 +225,7 @@ AAA1:
 BBB1:
             mQuery = "delete from gltranlink where (brancode is null or brancode=0 or brancode=1) and vochtype='HMREC' and vochno='" & SqlText(Trim(m_vochno)) & "' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             ' Each payment part becomes its own row only when it is non-zero. All of them credit
             ' the patient receivable code from adsetup. Cheque and card both debit the same
@@ -229,6 +239,7 @@ BBB1:
             mQuery = mQuery & "from hmrecmast a "
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " and isnull(a.discount,0)<>0 "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -239,6 +250,7 @@ BBB1:
             mQuery = mQuery & "from hmrecmast a "
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " and isnull(a.insamount,0)<>0 "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -249,6 +261,7 @@ BBB1:
             mQuery = mQuery & "from hmrecmast a "
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " and isnull(a.collcash,0)<>0 "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -259,6 +272,7 @@ BBB1:
             mQuery = mQuery & "from hmrecmast a "
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " and isnull(a.collcheq,0)<>0 "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -269,11 +283,13 @@ BBB1:
             mQuery = mQuery & "from hmrecmast a "
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " and isnull(a.collcard,0)<>0 "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
         ElseIf m_vochtype = "HMRECOUTS" Then
             ' Clears earlier link rows for this voucher whether or not they were flagged above.
             mQuery = "delete from gltranlink where (brancode is null or brancode=0 or brancode=1) and vochtype='HMRECOUTS' and vochno='" & SqlText(Trim(m_vochno)) & "' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -283,6 +299,7 @@ BBB1:
             mQuery = mQuery & "from hmrecmast a "
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " and isnull(a.discount,0)<>0 "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
 
             mQuery = "insert into gltranlink(brancode,vochtype,vochno,vochdate,tranno,dracctcode,drremarks,dramount,"
             mQuery = mQuery & "cracctcode,crremarks,cramount,iscancel) "
@@ -290,6 +307,7 @@ BBB1:
             mQuery = mQuery & "from hmrecmast a "
             mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.receiptno=" & Val(m_vochno) & " and isnull(a.paidamount,0)<>0 "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
         End If
 
         ' This runs for every vochtype. Rows flagged at the start are removed here, while rows
@@ -298,8 +316,7 @@ BBB1:
         ' vochtype ends with its gltranlink rows removed as well.
         mQuery = "delete from GLTran where iscancel=1 and (brancode is null or brancode=0 or brancode=1) and vochtype='" & SqlText(m_vochtype) & "' and vochno='" & SqlText(m_vochno) & "' "
         sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
-        ' Errors from the branch steps above are overwritten without being checked. Only this
-        ' delete and the next one stop the routine, and they show the failing SQL.
+        ' As in the branch steps above, an error stops the routine and shows the failing SQL.
         If Len(Trim(sErrMessage)) <> 0 Then
             MsgBox(sErrMessage & " " & mQuery)
             Exit Sub

@@ -345,14 +345,14 @@ HMRecDataOnly:
         sHMRECEIPT = sHMRECEIPT & "entrydate=" & Format(entrydate.Value, "yyyyMMdd").ToString & "&"
         sHMRECEIPT = sHMRECEIPT & "appid=" & Val(appid.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "consid=" & Val(drname.SelectedValue) & "&"
-        sHMRECEIPT = sHMRECEIPT & "drname=" & drname.Text & "&"
+        sHMRECEIPT = sHMRECEIPT & "drname=" & UrlText(drname.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "mrno=" & Val(mrno.Text) & "&"
-        sHMRECEIPT = sHMRECEIPT & "patientname=" & Trim(patientname.Text) & "&"
-        sHMRECEIPT = sHMRECEIPT & "paymentmode=" & paymentmode.Text & "&"
+        sHMRECEIPT = sHMRECEIPT & "patientname=" & UrlText(Trim(patientname.Text)) & "&"
+        sHMRECEIPT = sHMRECEIPT & "paymentmode=" & UrlText(paymentmode.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "consultation=" & Val(consultation.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "testcharges=" & Val(ttestcharges.Text) & "&"
-        sHMRECEIPT = sHMRECEIPT & "surgerycode=" & surgery_name.SelectedValue & "&"
-        sHMRECEIPT = sHMRECEIPT & "surgery_name=" & surgery_name.Text & "&"
+        sHMRECEIPT = sHMRECEIPT & "surgerycode=" & UrlText(surgery_name.SelectedValue) & "&"
+        sHMRECEIPT = sHMRECEIPT & "surgery_name=" & UrlText(surgery_name.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "daycare=" & Val(daycare.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "total=" & Val(tbillamnt.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "discount=" & Val(discount.Text) & "&"
@@ -361,22 +361,23 @@ HMRecDataOnly:
         sHMRECEIPT = sHMRECEIPT & "collcash=" & Val(collcash.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "collcheq=" & Val(collcheq.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "collcard=" & Val(collcard.Text) & "&"
-        sHMRECEIPT = sHMRECEIPT & "cheqno=" & Trim(cheqno.Text) & "&"
-        sHMRECEIPT = sHMRECEIPT & "cheqbank=" & Trim(cheqbank.Text) & "&"
-        sHMRECEIPT = sHMRECEIPT & "cardno=" & Trim(cardno.Text) & "&"
-        sHMRECEIPT = sHMRECEIPT & "cardbank=" & Trim(cardbank.Text) & "&"
+        sHMRECEIPT = sHMRECEIPT & "cheqno=" & UrlText(Trim(cheqno.Text)) & "&"
+        sHMRECEIPT = sHMRECEIPT & "cheqbank=" & UrlText(Trim(cheqbank.Text)) & "&"
+        sHMRECEIPT = sHMRECEIPT & "cardno=" & UrlText(Trim(cardno.Text)) & "&"
+        sHMRECEIPT = sHMRECEIPT & "cardbank=" & UrlText(Trim(cardbank.Text)) & "&"
         sHMRECEIPT = sHMRECEIPT & "paidamount=" & Val(paidamount.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "remainingamount=" & Val(remainingamount.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "waiving=0&"
-        sHMRECEIPT = sHMRECEIPT & "staffshift=" & Trim(staffshift.Text) & "&"
+        sHMRECEIPT = sHMRECEIPT & "staffshift=" & UrlText(Trim(staffshift.Text)) & "&"
         sHMRECEIPT = sHMRECEIPT & "claimcard=0&"
         sHMRECEIPT = sHMRECEIPT & "iscancel=0&cancuser=''&cancdate=''&"
-        sHMRECEIPT = sHMRECEIPT & "updtuser=" & sUserId & "&"
+        sHMRECEIPT = sHMRECEIPT & "updtuser=" & UrlText(sUserId) & "&"
         sHMRECEIPT = sHMRECEIPT & "updtdate=" & Format(Now, "yyyyMMddHHmm") & ""
         sHmrecURL = "hmpostreceipt.php?esid=tec&" & Trim(sHMRECEIPT) & ""
         sErrMessage = ExecSQLWeb(sHmrecURL)
-        ' Only a reply starting with "Error" stops the save. By this point the database rows and
-        ' ledger postings are already written.
+        If Err.Number <> 0 Then sErrMessage = "Error: " & Err.Description
+        ' Only a reply starting with "Error", or a call that raised an error, stops the save. By
+        ' this point the database rows and ledger postings are already written.
         If Strings.Left(sErrMessage, 5) = "Error" Then
             MsgBox(sErrMessage & " " & sHMRECEIPT)
             Exit Sub
@@ -411,6 +412,15 @@ EventExitSub:
     Private Function SqlText(ByVal sValue As Object) As String
         If sValue Is Nothing OrElse IsDBNull(sValue) Then Return ""
         Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(sValue))
+    End Function
+
+    ''' <summary>
+    ''' Nothing and DBNull become an empty string. Other values are converted to text and
+    ''' URL-encoded for use as one value of the web post's query string.
+    ''' </summary>
+    Private Function UrlText(ByVal sValue As Object) As String
+        If sValue Is Nothing OrElse IsDBNull(sValue) Then Return ""
+        Return Uri.EscapeDataString(CStr(sValue))
     End Function
 
 End Class

@@ -11,6 +11,7 @@ Public Class SaveTests
             EnterReceipt(f, "1001", 1150, 500)
             f.discount.Text = 100
             f.collcash.Text = 1000
+            f.cheqbank.Text = "HABIB & CO"
             f.cmdSav.PerformClick()
             Assert.Empty(Messages)
             Dim sInv As String = Format(Today, "yyMM") & "000001"
@@ -24,10 +25,13 @@ Public Class SaveTests
                 Table("select vochtype,tranno,dramount,cracctcode from gltranlink where vochno='1' order by vochtype,tranno"))
             ' Entry and update times are stored on the 24-hour clock.
             Assert.InRange(CDate(Rows("select entrdate from hmrecmast").Rows(0)(0)), Now.AddMinutes(-2), Now)
+            Assert.InRange(CDate(Rows("select updtdate from hmrecmast").Rows(0)(0)), Now.AddMinutes(-2), Now)
             Assert.Equal("TO RECORD SRB INV " & sInv & " - SRB 15% PATIENT: ALI RAZA", Rows("select drremarks from gltranlink where tranno=102").Rows(0)(0))
             Dim sPosted As String = File.ReadAllText(Path.Combine(WebData, "receipts.json"))
             Assert.Contains("""patientname"": ""ALI RAZA""", sPosted)
             Assert.Contains("""netamount"": ""1550""", sPosted)
+            ' Values are URL-encoded, so an ampersand in a bank name stays in that value.
+            Assert.Contains("""cheqbank"": ""HABIB & CO""", sPosted)
         End Using
     End Sub
 
@@ -89,6 +93,21 @@ Public Class SaveTests
             f.cmdSav.PerformClick()
             Assert.Equal({"9", sMonth & "000042"}, {f.receiptno.Text, f.srbinvno.Text})
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub LedgerLinkThatCannotBeWrittenIsShown()
+        Sql("alter table gltranlink add constraint linkamount check (dramount < 1000)")
+        Try
+            Using f = OpenForm()
+                EnterReceipt(f, "1001", 0, 1500)
+                Press("OK")
+                f.cmdSav.PerformClick()
+                Assert.Contains("linkamount", Messages.Single())
+            End Using
+        Finally
+            Sql("alter table gltranlink drop constraint linkamount")
+        End Try
     End Sub
 
     <Fact>

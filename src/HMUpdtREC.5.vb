@@ -116,7 +116,8 @@ Partial Public Class HMUpdtREC
         If AddMode = VariantType.Empty Then
             ' A nonzero error count blocks any further cancellation attempt.
             If misErrors > 0 Then Exit Sub
-            If my_date <> ap_date Then
+            ' Only the date parts are compared: a receipt of another day needs the password.
+            If my_date.Date <> ap_date.Date Then
                 ' The flag is reset before the dialog so an earlier successful check cannot
                 ' authorise this cancellation.
                 DLLModule.sAuthPwd = False
@@ -161,14 +162,14 @@ Partial Public Class HMUpdtREC
                 ADGLLink.RemoveGLLink(1, "HMINV", receiptno.Text)
                 ADGLLink.RemoveGLLink(1, "HMREC", receiptno.Text)
                 Dim iqstring As String = ""
-                ' If the web call raises an error, sErrMessage keeps its earlier empty value. Only
-                ' a reply beginning with "Error" is treated as a failure; any other reply is
-                ' cleared.
+                ' A web call that raises an error, or a reply beginning with "Error", is treated as
+                ' a failure; any other reply is cleared.
                 On Error Resume Next
                 ' The receipt number is trimmed but not escaped in this query string.
                 iqstring = "receiptno=" & Trim(receiptno.Text) & ""
                 sErrMessage = HMWebAPI2.hmdelereceipt(
                    iqstring)
+                If Err.Number <> 0 Then sErrMessage = "Error: " & Err.Description
 
                 If VB.Left(sErrMessage, 5) = "Error" Then
                 Else

@@ -367,7 +367,7 @@ Partial Public Class HMUpdtREC
             ' In the tax layout both rows carry trancode CONS, so the before-tax, tax and
             ' inclusive figures appear under each of them. All four figures are read from the
             ' form, not from the row.
-            If dtTable.Rows(i)("trancode") = "CONS" Then
+            If Convert.ToString(dtTable.Rows(i)("trancode")) = "CONS" Then
                 strdesc = strdesc & "<br>"
                 strdesc = strdesc & "Before Tax Rs. " & Trim(conswosrb.Text) & "<br>"
                 strdesc = strdesc & "SRB " & Trim(srbpct.Text) & "% Rs. " & Trim(srbamnt.Text) & "<br>"
@@ -472,8 +472,8 @@ Partial Public Class HMUpdtREC
         End If
 
         ' The payment block only appears when something was paid. Each payment method starts a row
-        ' with three cells. A later method first fills and closes the row left open by the one
-        ' before. The total paid fills the fourth cell of the last row opened.
+        ' with three cells. A later method first fills and closes the row left open by one before
+        ' it, if any. The total paid fills the fourth cell of the last row opened.
         If Val(paidamount.Text) <> 0 Then
             htmlBuilder.Append("<tr align='center' valign='top'>")
             htmlBuilder.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
@@ -501,10 +501,12 @@ Partial Public Class HMUpdtREC
                 htmlBuilder.Append("</td>")
             End If
             If Val(collcheq.Text) <> 0 Then
-                htmlBuilder.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
-                htmlBuilder.Append("&nbsp;")
-                htmlBuilder.Append("</td>")
-                htmlBuilder.Append("</tr>")
+                If Val(collcash.Text) <> 0 Then
+                    htmlBuilder.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
+                    htmlBuilder.Append("&nbsp;")
+                    htmlBuilder.Append("</td>")
+                    htmlBuilder.Append("</tr>")
+                End If
                 htmlBuilder.Append("<tr align='center' valign='top'>")
                 htmlBuilder.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
                 htmlBuilder.Append("&nbsp;")
@@ -518,10 +520,12 @@ Partial Public Class HMUpdtREC
                 htmlBuilder.Append("</td>")
             End If
             If Val(collcard.Text) <> 0 Then
-                htmlBuilder.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
-                htmlBuilder.Append("&nbsp;")
-                htmlBuilder.Append("</td>")
-                htmlBuilder.Append("</tr>")
+                If Val(collcash.Text) <> 0 Or Val(collcheq.Text) <> 0 Then
+                    htmlBuilder.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
+                    htmlBuilder.Append("&nbsp;")
+                    htmlBuilder.Append("</td>")
+                    htmlBuilder.Append("</tr>")
+                End If
                 htmlBuilder.Append("<tr align='center' valign='top'>")
                 htmlBuilder.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
                 htmlBuilder.Append("&nbsp;")

@@ -210,7 +210,7 @@ Partial Public Class HMUpdtREC
                     ' conswosrb 1000, srbpct 13, srbamnt 130 and consincsrb 1130 print as "Before
                     ' Tax Rs. 1000", "SRB 13% Rs. 130" and "Inclusive of Tax Rs. 1130" on separate
                     ' lines. These figures are not checked against each other or against tranamnt.
-                    If dtTable.Rows(m_row).Item("trancode") = "CONS" Then
+                    If Convert.ToString(dtTable.Rows(m_row).Item("trancode")) = "CONS" Then
                         m_desc &= "<br>"
                         m_desc = m_desc & "Before Tax Rs. " & Trim(conswosrb.Text) & "<br>"
                         m_desc = m_desc & "SRB " & Trim(srbpct.Text) & "% Rs. " & Trim(srbamnt.Text) & "<br>"
@@ -314,9 +314,9 @@ Partial Public Class HMUpdtREC
             m_sb.Append("</tr>")
         End If
         ' The payment rows are assembled across these blocks, and their order matters. Cash opens
-        ' a row with three cells. Each later method first closes the open row with an empty fourth
-        ' cell, then opens its own row. The paid total below fills the fourth cell of whichever
-        ' row is still open.
+        ' a row with three cells. Each later method first closes the open row, if an earlier
+        ' method opened one, with an empty fourth cell, then opens its own row. The paid total
+        ' below fills the fourth cell of whichever row is still open.
         If Val(paidamount.Text) <> 0 Then
             m_sb.Append("<tr align='left' valign='top'>")
             m_sb.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
@@ -346,13 +346,15 @@ Partial Public Class HMUpdtREC
                 m_sb.Append("<label style='float: right; width:40px'>" & Format(Val(collcash.Text), "#,#00.00") & "</label>")
                 m_sb.Append("</td>")
             End If
-            ' Closes the previous payment row with an empty amount cell, then opens the cheque
-            ' row. The cheque number appears inside the label.
+            ' Closes the cash row, if there is one, with an empty amount cell, then opens the
+            ' cheque row. The cheque number appears inside the label.
             If Val(collcheq.Text) <> 0 Then
-                m_sb.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
-                m_sb.Append("&nbsp;")
-                m_sb.Append("</td>")
-                m_sb.Append("</tr>")
+                If Val(collcash.Text) <> 0 Then
+                    m_sb.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
+                    m_sb.Append("&nbsp;")
+                    m_sb.Append("</td>")
+                    m_sb.Append("</tr>")
+                End If
                 m_sb.Append("<tr align='center' valign='top'>")
                 m_sb.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
                 m_sb.Append("&nbsp;")
@@ -365,13 +367,15 @@ Partial Public Class HMUpdtREC
                 m_sb.Append("<label style='float: right; width:40px'>" & Format(Val(collcheq.Text), "#,#00.00") & "</label>")
                 m_sb.Append("</td>")
             End If
-            ' Closes the previous payment row the same way, then opens the card row showing the
+            ' Closes an open cash or cheque row the same way, then opens the card row showing the
             ' text from cardno.
             If Val(collcard.Text) <> 0 Then
-                m_sb.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
-                m_sb.Append("&nbsp;")
-                m_sb.Append("</td>")
-                m_sb.Append("</tr>")
+                If Val(collcash.Text) <> 0 Or Val(collcheq.Text) <> 0 Then
+                    m_sb.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
+                    m_sb.Append("&nbsp;")
+                    m_sb.Append("</td>")
+                    m_sb.Append("</tr>")
+                End If
                 m_sb.Append("<tr align='center' valign='top'>")
                 m_sb.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
                 m_sb.Append("&nbsp;")

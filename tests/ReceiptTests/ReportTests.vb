@@ -44,6 +44,24 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub HtmlInvoicesTakeALineWithNoCodeAndAPaymentByChequeOnly()
+        Using f = OpenForm()
+            EnterReceipt(f, "1001", 0, 500)
+            f.collcheq.Text = 500
+            f.cmdSav.PerformClick()
+            Sql("insert into hmrectran(receiptno,tranno,trantype,trandesc,tranamnt,iscancel) values (1,2,'TESTS','EYE DROPS',0,0)")
+            ReadReport(Reports)
+            f.cmdPrvw.PerformClick()
+            For Each sBuilder In {"ConvertToHtmlFile", "ConvertToHtmlFileStax"}
+                Dim sHtml As String = GetType(HMUpdtREC).GetMethod(sBuilder, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+                Assert.Contains("EYE DROPS", sHtml)
+                ' Every cell stands inside a row.
+                Assert.DoesNotContain("</tr><td", sHtml)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PreviewOfAReceiptWithNoMasterRowSaysSo()
         Using f = OpenForm()
             EnterReceipt(f, "1001", 0, 500)

@@ -32,6 +32,8 @@ Public Class SaveTests
             Assert.Contains("""netamount"": ""1550""", sPosted)
             ' Values are URL-encoded, so an ampersand in a bank name stays in that value.
             Assert.Contains("""cheqbank"": ""HABIB & CO""", sPosted)
+            Dim sPostedTime As String = Text.RegularExpressions.Regex.Match(sPosted, """updtdate"": ""(\d+)""").Groups(1).Value
+            Assert.InRange(Date.ParseExact(sPostedTime, "yyyyMMddHHmm", Nothing), Now.AddMinutes(-2), Now)
         End Using
     End Sub
 

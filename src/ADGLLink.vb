@@ -57,7 +57,7 @@ Module ADGLLink
         ' above and the deletes at the end use m_vochtype, so they never touch these rows. Only
         ' the delete below clears earlier HMINV rows for this voucher.
         If m_vochtype = "HMINVTAX" Then
-            Dim I As Integer = 0
+            Dim iConsId As Integer = 0
             Dim aRsTmp As DataTable
             Dim sConsIncmCr As String = ""
             Dim sProcIncmCr As String = ""
@@ -70,26 +70,26 @@ Module ADGLLink
             ' character. So hmrecmast is matched on the number, while gltranlink is matched on the
             ' quoted text.
             mQuery = "select consid from hmrecmast where receiptno=" & Val(m_vochno) & " "
-            I = Val(GetItem(dsnCompType, dsnCompStr, mQuery))
-            aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from hmconsultants where consid=" & I & "")
+            iConsId = Val(GetItem(dsnCompType, dsnCompStr, mQuery))
+            aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from hmconsultants where consid=" & iConsId & "")
             ' With no consultant row, the consultant lookups are skipped and the setup codes are
             ' still read.
-            If aRsTmp.Rows.Count <= 0 Then GoTo AAA
+            If aRsTmp.Rows.Count <= 0 Then GoTo ReadSetupTax
             If IsDBNull(aRsTmp.Rows(0)("ConsIncmCr")) = False Then sConsIncmCr = Trim(aRsTmp.Rows(0)("ConsIncmCr"))
             If IsDBNull(aRsTmp.Rows(0)("ProcIncmCr")) = False Then sProcIncmCr = Trim(aRsTmp.Rows(0)("ProcIncmCr"))
 
-AAA:
+ReadSetupTax:
             aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from adsetup")
             ' If adsetup has no row, sPatRable and sSrbCode stay empty. The inserts below still
             ' run with those empty account codes.
-            If aRsTmp.Rows.Count <= 0 Then GoTo BBB
+            If aRsTmp.Rows.Count <= 0 Then GoTo WriteLinksTax
             If IsDBNull(aRsTmp.Rows(0)("PatRable")) = False Then sPatRable = Trim(aRsTmp.Rows(0)("PatRable"))
 
             If IsDBNull(aRsTmp.Rows(0)("TestIncm")) = False Then sTestIncm = Trim(aRsTmp.Rows(0)("TestIncm"))
 
             If IsDBNull(aRsTmp.Rows(0)("SrbCode")) = False Then sSrbCode = Trim(aRsTmp.Rows(0)("SrbCode"))
 
-BBB:
+WriteLinksTax:
             ' Removes every HMINV link row for this voucher, flagged or not, before the rows are
             ' rebuilt. Rerunning therefore does not duplicate them.
             mQuery = "delete from gltranlink where (brancode is null or brancode=0 or brancode=1) and vochtype='HMINV' and vochno='" & SqlText(Trim(m_vochno)) & "' "
@@ -134,7 +134,7 @@ BBB:
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
         ElseIf m_vochtype = "HMINV" Then
-            Dim I As Integer = 0
+            Dim iConsId As Integer = 0
             Dim aRsTmp As DataTable
             Dim sConsIncmCr As String = ""
             Dim sProcIncmCr As String = ""
@@ -144,22 +144,22 @@ BBB:
             Dim sSrbCode As String = ""
 
             mQuery = "select consid from hmrecmast where receiptno=" & Val(m_vochno) & " "
-            I = Val(GetItem(dsnCompType, dsnCompStr, mQuery))
-            aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from hmconsultants where consid=" & I & "")
-            If aRsTmp.Rows.Count <= 0 Then GoTo AAA0
+            iConsId = Val(GetItem(dsnCompType, dsnCompStr, mQuery))
+            aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from hmconsultants where consid=" & iConsId & "")
+            If aRsTmp.Rows.Count <= 0 Then GoTo ReadSetupInv
             If IsDBNull(aRsTmp.Rows(0)("ConsIncmCr")) = False Then sConsIncmCr = Trim(aRsTmp.Rows(0)("ConsIncmCr"))
             If IsDBNull(aRsTmp.Rows(0)("ProcIncmCr")) = False Then sProcIncmCr = Trim(aRsTmp.Rows(0)("ProcIncmCr"))
 
-AAA0:
+ReadSetupInv:
             aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from adsetup")
-            If aRsTmp.Rows.Count <= 0 Then GoTo BBB0
+            If aRsTmp.Rows.Count <= 0 Then GoTo WriteLinksInv
             If IsDBNull(aRsTmp.Rows(0)("PatRable")) = False Then sPatRable = Trim(aRsTmp.Rows(0)("PatRable"))
 
             If IsDBNull(aRsTmp.Rows(0)("TestIncm")) = False Then sTestIncm = Trim(aRsTmp.Rows(0)("TestIncm"))
 
             If IsDBNull(aRsTmp.Rows(0)("SrbCode")) = False Then sSrbCode = Trim(aRsTmp.Rows(0)("SrbCode"))
 
-BBB0:
+WriteLinksInv:
             mQuery = "delete from gltranlink where (brancode is null or brancode=0 or brancode=1) and vochtype='HMINV' and vochno='" & SqlText(Trim(m_vochno)) & "' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
@@ -197,7 +197,7 @@ BBB0:
             If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub
         ElseIf m_vochtype = "HMREC" Then
 
-            Dim I As Integer = 0
+            Dim iConsId As Integer = 0
             Dim aRsTmp As DataTable
             Dim sConsIncmCr As String = ""
             Dim sProcIncmCr As String = ""
@@ -207,22 +207,22 @@ BBB0:
             Dim sSrbCode As String = ""
 
             mQuery = "select consid from hmrecmast where receiptno=" & Val(m_vochno) & " "
-            I = Val(GetItem(dsnCompType, dsnCompStr, mQuery))
-            aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from hmconsultants where consid=" & I & "")
-            If aRsTmp.Rows.Count <= 0 Then GoTo AAA1
+            iConsId = Val(GetItem(dsnCompType, dsnCompStr, mQuery))
+            aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from hmconsultants where consid=" & iConsId & "")
+            If aRsTmp.Rows.Count <= 0 Then GoTo ReadSetupRec
             If IsDBNull(aRsTmp.Rows(0)("ConsIncmCr")) = False Then sConsIncmCr = Trim(aRsTmp.Rows(0)("ConsIncmCr"))
             If IsDBNull(aRsTmp.Rows(0)("ProcIncmCr")) = False Then sProcIncmCr = Trim(aRsTmp.Rows(0)("ProcIncmCr"))
 
-AAA1:
+ReadSetupRec:
             aRsTmp = getdata(dsnCompType, dsnCompStr, "select * from adsetup")
-            If aRsTmp.Rows.Count <= 0 Then GoTo BBB1
+            If aRsTmp.Rows.Count <= 0 Then GoTo WriteLinksRec
             If IsDBNull(aRsTmp.Rows(0)("PatRable")) = False Then sPatRable = Trim(aRsTmp.Rows(0)("PatRable"))
 
             If IsDBNull(aRsTmp.Rows(0)("TestIncm")) = False Then sTestIncm = Trim(aRsTmp.Rows(0)("TestIncm"))
 
             If IsDBNull(aRsTmp.Rows(0)("SrbCode")) = False Then sSrbCode = Trim(aRsTmp.Rows(0)("SrbCode"))
 
-BBB1:
+WriteLinksRec:
             mQuery = "delete from gltranlink where (brancode is null or brancode=0 or brancode=1) and vochtype='HMREC' and vochno='" & SqlText(Trim(m_vochno)) & "' "
             sErrMessage = Exec_SQL(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(sErrMessage)) <> 0 Then MsgBox(sErrMessage & " " & mQuery) : Exit Sub

@@ -15,13 +15,13 @@ Partial Public Class HMUpdtREC
 
     End Sub
 
-    Private Sub h_patcode_Click(sender As Object, e As EventArgs) Handles h_mrno.Click
+    Private Sub h_mrno_Click(sender As Object, e As EventArgs) Handles h_mrno.Click
         mrno.Text = HelpShow("mrno", Me.Name, mrno.Text, "mrno", "")
         mrno.Focus()
 
     End Sub
 
-    Private Sub patcode_KeyDown(sender As Object, e As KeyEventArgs) Handles mrno.KeyDown
+    Private Sub mrno_KeyDown(sender As Object, e As KeyEventArgs) Handles mrno.KeyDown
 
         If e.KeyCode = Keys.F2 Then
             ' F2 opens the same help picker as the button. Its result replaces the typed code.
@@ -31,7 +31,7 @@ Partial Public Class HMUpdtREC
 
     End Sub
 
-    Private Sub patcode_LostFocus(sender As Object, e As EventArgs) Handles mrno.LostFocus
+    Private Sub mrno_LostFocus(sender As Object, e As EventArgs) Handles mrno.LostFocus
 
         Dim rsPatient As DataTable
         ' Lookups and recalculation run only in add or edit mode, so loading a record with AddMode
@@ -485,9 +485,9 @@ Partial Public Class HMUpdtREC
         If DataGridView2.Rows.Count <= 0 Then Exit Sub
         If e.RowIndex < 0 Then Exit Sub
 
-        Dim psrcherp As ShowCrystal
+        Dim vform As ShowCrystal
         Dim pQuery As String
-        Dim mrcprpt As HMPrntRcptNew
+        Dim creport As HMPrntRcptNew
 
         Me.Cursor = Cursors.AppStarting
         pQuery = "select a.entrydate,a.PaymentMode,a.receiptno,a.mrno,a.patientname,a.drname,a.prevdues,"
@@ -513,14 +513,14 @@ Partial Public Class HMUpdtREC
             MsgBox("Data not exist for selected criteria")
             Exit Sub
         End If
-        mrcprpt = New HMPrntRcptNew
-        mrcprpt.SetDataSource(dtTable)
+        creport = New HMPrntRcptNew
+        creport.SetDataSource(dtTable)
 
         Me.Cursor = Cursors.Default
 
-        psrcherp = New ShowCrystal
-        With psrcherp
-            .CrystalReportViewer1.ReportSource = mrcprpt
+        vform = New ShowCrystal
+        With vform
+            .CrystalReportViewer1.ReportSource = creport
             .ShowDialog()
         End With
 

@@ -13,14 +13,14 @@ Partial Public Class HMUpdtREC
     Private Function ConvertToHtmlFileStax() As String
         Dim dtComp As DataTable
         Dim m_cols As String
-        Dim m_webem As String
-        Dim m_stax As String
+        Dim m_gstno As String
+        Dim m_ntnno As String
         Dim m_sumcols As String
         Dim m_sb As StringBuilder
         Dim m_html As String = ""
         m_sb = New StringBuilder()
-        m_stax = ""
-        m_webem = ""
+        m_ntnno = ""
+        m_gstno = ""
 
         ' Only the first company row is read. ntnno prints as NTN and GstNo as SNTN.
         mQuery = "select * from adcompany "
@@ -33,10 +33,10 @@ Partial Public Class HMUpdtREC
         If dtComp.Rows.Count <= 0 Then
         Else
             If IsDBNull(dtComp.Rows(0).Item("ntnno")) = False Then
-                m_stax = Trim(dtComp.Rows(0).Item("ntnno"))
+                m_ntnno = Trim(dtComp.Rows(0).Item("ntnno"))
             End If
             If IsDBNull(dtComp.Rows(0).Item("GstNo")) = False Then
-                m_webem = Trim(dtComp.Rows(0).Item("GstNo"))
+                m_gstno = Trim(dtComp.Rows(0).Item("GstNo"))
             End If
         End If
 
@@ -67,12 +67,12 @@ Partial Public Class HMUpdtREC
         m_sb.Append("<table align='left' cellpadding='5' cellspacing='0' style='font-size: x-small;'>")
         m_sb.Append("<tr align='left' valign='center'>")
         m_sb.Append("<td align='left' valign='center'>")
-        m_sb.Append("<span style='font-size:14px;font-weight:bold;align:left;text-align:left;'>NTN: " & m_stax & "</span><br>")
+        m_sb.Append("<span style='font-size:14px;font-weight:bold;align:left;text-align:left;'>NTN: " & m_ntnno & "</span><br>")
         m_sb.Append("</td>")
         m_sb.Append("</tr>")
         m_sb.Append("<tr align='left' valign='center'>")
         m_sb.Append("<td align='left' valign='center'>")
-        m_sb.Append("<span style='font-size:14px;font-weight:bold;align:left;text-align:left;'>SNTN: " & m_webem & "</span><br>")
+        m_sb.Append("<span style='font-size:14px;font-weight:bold;align:left;text-align:left;'>SNTN: " & m_gstno & "</span><br>")
         m_sb.Append("</td>")
         m_sb.Append("</tr>")
         m_sb.Append("<tr align='center' valign='center'>")
@@ -456,7 +456,7 @@ Partial Public Class HMUpdtREC
     ''' Find_Now runs on every change to findsrbinvno, including each keystroke and clearing the
     ''' box.
     ''' </summary>
-    Private Sub TextBox1_TextChanged(sender As System.Object, e As System.EventArgs) Handles findsrbinvno.TextChanged
+    Private Sub findsrbinvno_TextChanged(sender As System.Object, e As System.EventArgs) Handles findsrbinvno.TextChanged
         Call Find_Now()
     End Sub
 
@@ -483,8 +483,8 @@ Partial Public Class HMUpdtREC
     ''' </summary>
     Private Function ConvertToHtmlFile_PresSheet() As String
 
-        Dim m_webem As String = ""
-        Dim m_stax As String = ""
+        Dim m_gstno As String = ""
+        Dim m_ntnno As String = ""
 
         ' Uses the same company lookup as the tax invoice: the first row only, with empty strings
         ' when there is no row or the columns are null.
@@ -494,10 +494,10 @@ Partial Public Class HMUpdtREC
         If dtComp.Rows.Count <= 0 Then
         Else
             If IsDBNull(dtComp.Rows(0).Item("ntnno")) = False Then
-                m_stax = Trim(dtComp.Rows(0).Item("ntnno"))
+                m_ntnno = Trim(dtComp.Rows(0).Item("ntnno"))
             End If
             If IsDBNull(dtComp.Rows(0).Item("GstNo")) = False Then
-                m_webem = Trim(dtComp.Rows(0).Item("GstNo"))
+                m_gstno = Trim(dtComp.Rows(0).Item("GstNo"))
             End If
         End If
 

@@ -8,14 +8,14 @@ Imports System.Web.UI.WebControls
 Partial Public Class HMUpdtREC
     Inherits System.Windows.Forms.Form
 
-    Private Sub POUpdtPUR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub HMUpdtREC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dt As DataTable
         Dim dtApp As DataTable
         Dim sLogicVersion As String = ""
-        Dim Fver, dllPath As String
+        Dim sAsmName, dllPath As String
         Dim FVerInfo
-        Fver = Me.GetType().Assembly.GetName.Name
-        dllPath = Fver & ".dll"
+        sAsmName = Me.GetType().Assembly.GetName.Name
+        dllPath = sAsmName & ".dll"
         ' The version appears only if the assembly's DLL sits in sComponentPath; otherwise the
         ' title ends with "Ver. " and nothing after it.
         If System.IO.File.Exists(sComponentPath & "\" & dllPath) Then

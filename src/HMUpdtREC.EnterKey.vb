@@ -14,7 +14,7 @@ Partial Class HMUpdtREC
                 ' Both sides are upper-cased, so the match ignores case ("Checkbox" still matches
                 ' CheckBox). It compares the exact type name, so a subclass such as MaskedTextBox
                 ' falls through to the base handling.
-                Dim ctlName As String = Me.ActiveControl.GetType().Name.Trim().ToString().ToUpper()
+                Dim ctlName As String = Me.ActiveControl.GetType().Name.Trim().ToUpper()
                 If ctlName = "NumericUpDown".ToUpper() Then
                     SendKeys.Send("{tab}")
                     ' Returning True marks Enter as handled, so the focused control never receives

@@ -151,7 +151,6 @@ Partial Public Class HMUpdtREC
         ' query.
         mFindQuery += "order by a.receiptno desc "
 
-        dtFindHelpData = New DataTable("FindHelpData")
         dtFindHelpData = getdataseq(dsnCompType, dsnCompStr, mFindQuery)
         FindGrid.DataSource = dtFindHelpData.DefaultView
 
@@ -385,10 +384,6 @@ Partial Public Class HMUpdtREC
     Private Sub DataGridView1_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
 
         If AddMode < 1 Then Exit Sub
-        If DataGridView1.ReadOnly = False And DataGridView1.RowCount > 0 Then
-            With DataGridView1
-            End With
-        End If
         RefrTotal()
 
     End Sub
@@ -419,7 +414,7 @@ Partial Public Class HMUpdtREC
 
         ' Bill = tests + consultation + day care. Then gross = bill - discount, net = gross -
         ' insurance, remaining = net - paid.
-        tbillamnt.Text = Val(tbillamnt.Text) + 0 + Val(consultation.Text) + Val(daycare.Text)
+        tbillamnt.Text = Val(tbillamnt.Text) + Val(consultation.Text) + Val(daycare.Text)
 
         gamount.Text = Val(tbillamnt.Text) - Val(discount.Text)
         netamount.Text = Val(gamount.Text) - Val(insamount.Text)

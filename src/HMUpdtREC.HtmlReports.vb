@@ -12,12 +12,9 @@ Partial Public Class HMUpdtREC
     ''' </summary>
     Private Function ConvertToHtmlFileStax() As String
         Dim dtComp As DataTable
-        Dim m_cols As String
         Dim m_gstno As String
         Dim m_ntnno As String
-        Dim m_sumcols As String
         Dim m_sb As StringBuilder
-        Dim m_html As String = ""
         m_sb = New StringBuilder()
         m_ntnno = ""
         m_gstno = ""
@@ -159,10 +156,6 @@ Partial Public Class HMUpdtREC
 
         'TRANSACTION DETAILS
         m_sb.Append("<table width='70%' left='10%' align='left' cellpadding='5' cellspacing='0' style='border:solid 1px Silver;font-size:x-small;'>")
-        m_cols = ""
-        m_cols = "TRANNO,TRANTYPE,TRANDESC,TRANAMNT"
-        m_sumcols = ""
-        m_sumcols = "TRANNO,TRANAMNT"
         m_sb.Append("<tr align='left' valign='top'>")
         m_sb.Append("<td width='40px' align='center' valign='top' style='border: solid 1px blue;'>")
         m_sb.Append("S.No.")
@@ -444,8 +437,7 @@ Partial Public Class HMUpdtREC
         m_sb.Append("</body>")
         m_sb.Append("</html>")
 
-        m_html = m_sb.ToString()
-        Return m_html
+        Return m_sb.ToString()
     End Function
 
     Private Sub cmdext_Click(sender As System.Object, e As System.EventArgs) Handles cmdExt.Click
@@ -469,8 +461,7 @@ Partial Public Class HMUpdtREC
     ''' </summary>
     Private Sub cmdPrntPS_Click(sender As Object, e As EventArgs) Handles cmdPrntPS.Click
         Me.Cursor = Cursors.AppStarting
-        Dim m_body As String = ""
-        m_body = ConvertToHtmlFile_PresSheet()
+        Dim m_body As String = ConvertToHtmlFile_PresSheet()
         Me.Cursor = Cursors.Default
         With New ShowHTMLRpt
             .WebBrowser1.DocumentText = m_body
@@ -501,12 +492,7 @@ Partial Public Class HMUpdtREC
             End If
         End If
 
-        Dim m_html As String
         'HEADER AND COMPANY DETAILS
-
-        m_html = ""
-
-
         Dim m_sb As StringBuilder
         m_sb = New StringBuilder()
 
@@ -629,8 +615,7 @@ Partial Public Class HMUpdtREC
         m_sb.Append("</body>")
         m_sb.Append("</html>")
 
-        m_html = m_sb.ToString()
-        Return m_html
+        Return m_sb.ToString()
 
     End Function
 End Class

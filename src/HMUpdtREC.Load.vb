@@ -20,7 +20,7 @@ Partial Public Class HMUpdtREC
         ' title ends with "Ver. " and nothing after it.
         If System.IO.File.Exists(sComponentPath & "\" & dllPath) Then
             FVerInfo = FileVersionInfo.GetVersionInfo(sComponentPath & "\" & dllPath)
-            sLogicVersion = FVerInfo.FileVersion.ToString
+            sLogicVersion = FVerInfo.FileVersion
         End If
 
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") Ver. " & sLogicVersion

@@ -16,7 +16,7 @@ Partial Public Class HMUpdtREC
         Dim ntnnum As String
         ntnnum = "" : Dim gstnnum As String : gstnnum = ""
 
-        tQuery = "" : tQuery = "select * from adcompany "
+        tQuery = "select * from adcompany "
         dtcompany = getdata(dsnCompType, dsnCompStr, tQuery)
         ' Only the first adcompany row is used. With no row, or null columns, NTN and SNTN print
         ' with empty values.
@@ -157,8 +157,7 @@ Partial Public Class HMUpdtREC
 
         Me.Cursor = Cursors.AppStarting
         Dim vform As ShowHTMLRpt
-        Dim strHTML As String = ""
-        strHTML = ConvertToHtmlFile()
+        Dim strHTML As String = ConvertToHtmlFile()
         Me.Cursor = Cursors.Default
         vform = New ShowHTMLRpt
         With vform
@@ -173,7 +172,6 @@ Partial Public Class HMUpdtREC
     ''' the string to the browser control.
     ''' </summary>
     Private Function ConvertToHtmlFile() As String
-        Dim strHTML As String = ""
         Dim htmlBuilder As StringBuilder = New StringBuilder
         Dim i As Integer
         Dim dtcompany As DataTable
@@ -315,12 +313,6 @@ Partial Public Class HMUpdtREC
 
         htmlBuilder.Append("<table width='70%' left='10%' align='left' border='1px' cellpadding='5' cellspacing='0' ")
         htmlBuilder.Append("style='border: solid 1px Silver; font-size: x-small;'>")
-
-        Dim strArrDisplay As String = ""
-        strArrDisplay = "TRANNO,TRANTYPE,TRANDESC,TRANAMNT"
-
-        Dim strArrAmount As String = ""
-        strArrAmount = "TRANNO,TRANAMNT"
 
         htmlBuilder.Append("<tr align='center' valign='top'>")
         htmlBuilder.Append("<td width='40px' align='center' valign='top' style='border: solid 1px blue;'>")
@@ -593,8 +585,7 @@ Partial Public Class HMUpdtREC
         htmlBuilder.Append("</body>")
         htmlBuilder.Append("</html>")
 
-        strHTML = htmlBuilder.ToString
-        Return strHTML
+        Return htmlBuilder.ToString
     End Function
 
 End Class

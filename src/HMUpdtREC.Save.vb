@@ -11,23 +11,20 @@ Partial Public Class HMUpdtREC
         ' Each check runs only while no earlier check has failed, so at most one warning is shown.
         misErrors = Nothing
         If misErrors <= 0 And IsDBNull(entrydate.Value) Then
-            Dim mAnswer As VariantType = MsgBox("Date not properly entered!", , "WARNING")
+            MsgBox("Date not properly entered!", , "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors <= 0 And Val(mrno.Text) <= 0 Then
-            Dim mAnswer As VariantType = MsgBox("Enter proper Patient Name, save will not process further", , "WARNING")
+            MsgBox("Enter proper Patient Name, save will not process further", , "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors <= 0 And Len(Trim(drname.Text)) <= 0 Then
-            Dim mAnswer As VariantType = MsgBox("Enter proper Consultant Code, save will not process further", , "WARNING")
+            MsgBox("Enter proper Consultant Code, save will not process further", , "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors <= 0 And Val(remainingamount.Text) < 0 Then
-            Dim mAnswer As VariantType = MsgBox("Balance in Negative not acceptable, save will not process further", , "WARNING")
+            MsgBox("Balance in Negative not acceptable, save will not process further", , "WARNING")
             misErrors = misErrors + 1
-        End If
-        If misErrors > 0 Then
-            GoTo EventExitSub
         End If
         If misErrors > 0 Then
             GoTo EventExitSub
@@ -124,7 +121,7 @@ InsertHMRECTRANS:
         If Len(Trim(sErrMessage)) > 0 Then GoTo CancelHMRECTRAN
 
         mQuery = "Update HMRecMast Set "
-        mQuery = mQuery & "entrydate='" & Format(entrydate.Value, sDtQuery).ToString & "',"
+        mQuery = mQuery & "entrydate='" & Format(entrydate.Value, sDtQuery) & "',"
         mQuery = mQuery & "srbinvno='" & SqlText(Trim(srbinvno.Text)) & "',"
         ' Characters 5 onward are the monthly counter after the yyMM prefix. For example, prefix
         ' followed by 000042 stores 42.
@@ -341,8 +338,8 @@ HMRecDataOnly:
         sHMRECEIPT = ""
         On Error Resume Next
         sHMRECEIPT = sHMRECEIPT & "receiptno=" & receiptno.Text & "&"
-        sHMRECEIPT = sHMRECEIPT & "entrydatefmt=" & Format(entrydate.Value, sDtQuery).ToString & "&"
-        sHMRECEIPT = sHMRECEIPT & "entrydate=" & Format(entrydate.Value, "yyyyMMdd").ToString & "&"
+        sHMRECEIPT = sHMRECEIPT & "entrydatefmt=" & Format(entrydate.Value, sDtQuery) & "&"
+        sHMRECEIPT = sHMRECEIPT & "entrydate=" & Format(entrydate.Value, "yyyyMMdd") & "&"
         sHMRECEIPT = sHMRECEIPT & "appid=" & Val(appid.Text) & "&"
         sHMRECEIPT = sHMRECEIPT & "consid=" & Val(drname.SelectedValue) & "&"
         sHMRECEIPT = sHMRECEIPT & "drname=" & UrlText(drname.Text) & "&"

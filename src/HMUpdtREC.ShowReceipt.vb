@@ -63,7 +63,7 @@ Partial Public Class HMUpdtREC
 
             ' A CurRec of zero or less means no existing receipt is loaded. Only in that case,
             ' with AddMode Null, is the form set up as a new entry.
-            If CInt(CurRec) <= 0 Then
+            If CurRec <= 0 Then
                 If AddMode = VB.VariantType.Null Then
                     entrydate.Value = mCurrDate
                     receiptno.Text = "**NEW**"
@@ -102,7 +102,7 @@ Partial Public Class HMUpdtREC
                     ' If entrydate is NULL or cannot be parsed after formatting with sDtFormatMMM,
                     ' the error is ignored and the picker keeps its previous date.
                     On Error Resume Next
-                    entrydate.Value = CDate(Format(dtTemp.Rows(0)("entrydate"), sDtFormatMMM).ToString)
+                    entrydate.Value = CDate(Format(dtTemp.Rows(0)("entrydate"), sDtFormatMMM))
                     On Error GoTo 0
 
                     If IsDBNull(dtTemp.Rows(0)("mrno")) = True Then

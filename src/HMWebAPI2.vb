@@ -16,63 +16,47 @@ Module HMWebAPI2
     ''' </summary>
     Public Function hmpostpatients(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         ' Trim strips only outer spaces. Values inside the query are sent exactly as given, so
         ' anything needing URL encoding must be encoded by the caller.
         m_Qry = "hmpostpatients.php?esid=tec&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
     Public Function hmpostappointments(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         m_Qry = "hmpostappointments.php?esid=tec&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
     Public Function HM_Delete_Appointment(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         ' The URL has the same shape as in the other wrappers; the "&" is simply split into its
         ' own literal.
         m_Qry = "hmappdel.php?esid=tec" & "&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
     Public Function HM_Post_Appointment(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         m_Qry = "postappointment.php?esid=tec&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
     Public Function hmdeletepatient(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         m_Qry = "hmdeletepatient.php?esid=tec&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
     Public Function hmpostreceipt(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         m_Qry = "hmpostreceipt.php?esid=tec&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
     Public Function hmdelereceipt(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         m_Qry = "hmdelereceipt.php?esid=tec&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
     Public Function hmcreatetemplate(ByVal m_urlquery) As String
         Dim m_Qry As String
-        Dim m_Ret As String
         m_Qry = "hmcreatetemplate.php?esid=tec&" & Trim(m_urlquery) & ""
-        m_Ret = DBFunctions.ExecSQLWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.ExecSQLWeb(m_Qry)
     End Function
 
     ''' <summary>
@@ -81,44 +65,32 @@ Module HMWebAPI2
     ''' </summary>
     Public Function hmgetappreg(ByVal m_cond As String) As DataTable
         Dim m_Qry As String
-        Dim m_Ret As DataTable
         m_Qry = "hmgetappregs.php?esid=tec&" & m_cond & ""
-        m_Ret = DBFunctions.GetDataWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.GetDataWeb(m_Qry)
     End Function
     Public Function hmgetappointments(ByVal m_cond As String) As DataTable
         Dim m_Qry As String
-        Dim m_Ret As DataTable
         m_Qry = "hmgetappointments.php?esid=tec&" & m_cond & ""
-        m_Ret = DBFunctions.GetDataWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.GetDataWeb(m_Qry)
     End Function
     Public Function hmgettemplate(ByVal m_cond As String) As DataTable
         Dim m_Qry As String
-        Dim m_Ret As DataTable
         m_Qry = "hmgettemplate.php?esid=tec&" & m_cond & ""
-        m_Ret = DBFunctions.GetDataWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.GetDataWeb(m_Qry)
     End Function
     Public Function hmgetappts(ByVal m_cond As String) As DataTable
         Dim m_Qry As String
-        Dim m_Ret As DataTable
         m_Qry = "hmgetappts.php?esid=tec&" & m_cond & ""
-        m_Ret = DBFunctions.GetDataWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.GetDataWeb(m_Qry)
     End Function
     Public Function hmget_appregsd(ByVal m_cond As String) As DataTable
         Dim m_Qry As String
-        Dim m_Ret As DataTable
         m_Qry = "hmappregsd.php?esid=tec&" & m_cond & ""
-        m_Ret = DBFunctions.GetDataWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.GetDataWeb(m_Qry)
     End Function
     Public Function hmget_appregss(ByVal m_cond As String) As DataTable
         Dim m_Qry As String
-        Dim m_Ret As DataTable
         m_Qry = "hmappregss.php?esid=tec&" & m_cond & ""
-        m_Ret = DBFunctions.GetDataWeb(m_Qry)
-        Return m_Ret
+        Return DBFunctions.GetDataWeb(m_Qry)
     End Function
 End Module

@@ -267,7 +267,6 @@ Module HelpModule
             ' after it returns, so they must be set before the dialog is closed.
             nF.ShowDialog()
         End If
-        HelpShow = sHelpSele
         If sHelpSele = True Then
             ' The text comes from sHelpText, so the value returned depends on what the find window
             ' stored there.

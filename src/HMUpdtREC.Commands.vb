@@ -132,8 +132,7 @@ Partial Public Class HMUpdtREC
                 End If
             End If
             Dim iResp
-            ' Style 4 is a Yes/No box.
-            iResp = MsgBox("Are You Sure, Delete this document ?", 4, "Question")
+            iResp = MsgBox("Are You Sure, Delete this document ?", vbYesNo, "Question")
             If iResp = vbYes Then
                 misErrors = VariantType.Empty
                 sErrMessage = ""

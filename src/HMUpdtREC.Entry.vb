@@ -9,8 +9,8 @@ Partial Public Class HMUpdtREC
 
     Private Sub cmdrev_Click(sender As Object, e As EventArgs) Handles cmdRev.Click
         ' The current record is dropped and the form reloads in view mode.
-        CurRec = vbEmpty
-        AddMode = 0
+        CurRec = VariantType.Empty
+        AddMode = VariantType.Empty
         InitReco()
 
     End Sub
@@ -220,9 +220,9 @@ Partial Public Class HMUpdtREC
         ' A receipt number that is not numeric is not opened.
         If Val(mVch) = 0 Then Exit Sub
         receiptno.Text = mVch
-        ' The tab is switched first, then the receipt loads in view mode (AddMode 0).
+        ' The tab is switched first, then the receipt loads in view mode (AddMode Empty).
         TabControl1.SelectedTab = TabPage1
-        AddMode = 0
+        AddMode = VariantType.Empty
         InitReco()
 
     End Sub

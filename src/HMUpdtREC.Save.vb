@@ -9,7 +9,7 @@ Partial Public Class HMUpdtREC
         RefrTotal()
 
         ' Each check runs only while no earlier check has failed, so at most one warning is shown.
-        misErrors = Nothing
+        misErrors = VariantType.Empty
         If misErrors <= 0 And IsDBNull(entrydate.Value) Then
             MsgBox("Date not properly entered!", , "WARNING")
             misErrors = misErrors + 1
@@ -48,7 +48,7 @@ Partial Public Class HMUpdtREC
         End If
 
         txtMessage.Text = ""
-        misErrors = Nothing
+        misErrors = VariantType.Empty
         sErrMessage = ""
         Dim sRecNum As String
         sRecNum = ""
@@ -393,7 +393,7 @@ HMRecDataOnly:
         Find_Now()
         'then determines the right record to position at.
         mCurrDate = entrydate.Value
-        AddMode = Nothing
+        AddMode = VariantType.Empty
         CurRec = VariantType.Null
         RefrForm()
         ActiForm()
